@@ -127,11 +127,9 @@ Public Class can_configure
         End If
         tempstred = MaskCode.Text
         If (IsHex(tempstred)) Then
-            tempstr = "&H"
-            tempstr = tempstr & tempstred
             ' IsHex has already rejected empty or non-hex text, and MaxLength 8 keeps the value to
-            ' at most 32 bits.
-            acceptancemask = Val(tempstr)
+            ' at most 32 bits. Val would read four digits or fewer as 16 bits and sign-extend them.
+            acceptancemask = Convert.ToInt32(tempstred, 16)
         Else
             CanPortStatus.Items.Add("Invalid  acceptance mask value!")
             Device.acCanClose()
@@ -146,9 +144,7 @@ Public Class can_configure
         End If
         tempstred = AccCode.Text
         If (IsHex(tempstred)) Then
-            tempstr = "&H"
-            tempstr = tempstr & tempstred
-            accodetmp = Val(tempstr)
+            accodetmp = Convert.ToInt32(tempstred, 16)
         Else
             CanPortStatus.Items.Add("Invalid  acceptance code value!")
             Device.acCanClose()
