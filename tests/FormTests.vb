@@ -113,6 +113,21 @@ Public Class CanSendTests
         Assert.Equal("Start", Find("StartStop").Text)
     End Sub
 
+    <Fact>
+    Public Sub StartRightAfterStopSendsOneNumberedRun()
+        Show(New Can_Send.can_send)
+        StartStop()
+        Assert.True(PumpUntil(Function() Items().Length >= 2))
+        StartStop()
+        Application.DoEvents()
+        StartStop()
+        StopAfter(6)
+        Dim list As String() = Items()
+        For i As Integer = 1 To list.Length - 1
+            Assert.Equal("Package " & (list.Length - i) & " sending ok!", list(i))
+        Next
+    End Sub
+
     <Theory>
     <InlineData("CanPort", "can9", "Failed to open the CAN port, please check the CAN port name!")>
     <InlineData("BaudRate", "300", "Failed to set baud rate!")>

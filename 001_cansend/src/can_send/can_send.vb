@@ -87,7 +87,6 @@ Public Class can_send
         Dim RData(0) As canmsg_t
         ReDim RData(0).data(7)
 
-		m_bRun = True
 		While m_bRun
             If Not rtrflag Then      'if it is not a RTR package
                 ' The payload is the decimal digits of the next package number, one digit per
@@ -146,13 +145,13 @@ Public Class can_send
                 End If
             End If
 
-            ' The list belongs to the UI thread, so the update is marshalled there, and this call
-            ' waits for it.
-            ShowStatus.Invoke(Delegate1, New Object() {strdata})
+            ' The list belongs to the UI thread, so the update is marshalled there. This call does
+            ' not wait for it, so Stop can wait for this thread to end.
+            ShowStatus.BeginInvoke(Delegate1, New Object() {strdata})
 
             Thread.Sleep(100)
 		End While
-		ShowStatus.Invoke(Delegate1, New Object() {"Stop write!"})
+		ShowStatus.BeginInvoke(Delegate1, New Object() {"Stop write!"})
 	End Sub
 
 	Private Sub StartStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartStop.Click
@@ -162,8 +161,6 @@ Public Class can_send
         Dim count As Integer = 0
         Dim time As Integer = 0
         Dim portname As String
-
-        Thread1 = New Thread(AddressOf SendThread)
 
         If StartStop.Text = "Start" Then
             StartStop.Text = "Stop"
@@ -209,6 +206,7 @@ Public Class can_send
                 btr0Value = Convert.ToByte(temp, 16)
                 temp = BTR1.Text
                 btr1Value = Convert.ToByte(temp, 16)
+                On Error GoTo L3
                 code = Device.acSetBaudRegister(btr0Value, btr1Value)
                 If code < 0 Then
                     ShowStatus.Items.Add("Failed to set baud rate!")
@@ -241,9 +239,15 @@ Public Class can_send
                 StartStop.Text = "Start"
                 Return
             End If
+            ' The flag is set before the thread starts, so a Stop that comes at once is not undone.
+            m_bRun = True
+            Thread1 = New Thread(AddressOf SendThread)
             Thread1.Start()
         Else
+            ' The thread finishes its write and wait before the port is closed under it, so it
+            ' can't go on when Start sets the flag again.
             m_bRun = False
+            Thread1.Join()
             Device.acCanClose()
             StartStop.Text = "Start"
         End If
@@ -253,6 +257,14 @@ L1:
 L3:
         Device.acCanClose()
         StartStop.Text = "Start"
+    End Sub
+
+    ''' <summary>
+    ''' The thread lists its results on this window, so it ends before the window goes.
+    ''' </summary>
+    Private Sub can_send_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        m_bRun = False
+        If Thread1 IsNot Nothing Then Thread1.Join()
     End Sub
 
 End Class
