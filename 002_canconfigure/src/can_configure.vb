@@ -80,7 +80,7 @@ Public Class can_configure
         Dim CanStatus As AdvCAN.CanStatusPar_t
         CanPortStatus.Items.Clear()
         Dim Status As Integer
-        Dim port As Integer
+        Dim baud As Integer
         Dim acceptancemask, accodetmp As Integer
         Dim writetimeout, readtimeout As Integer
         Dim tempstr, tempstred As String
@@ -105,8 +105,8 @@ Public Class can_configure
         ' the list.
         On Error GoTo L2
 
-        port = CUInt(BaudRate.Text)
-        Status = Device.acSetBaud(port)
+        baud = CUInt(BaudRate.Text)
+        Status = Device.acSetBaud(baud)
         If (Status < 0) Then
             CanPortStatus.Items.Add("Failed to set baud rate!")
             Device.acCanClose()
