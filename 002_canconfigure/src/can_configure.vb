@@ -101,9 +101,9 @@ Public Class can_configure
         End If
 
         ' Any runtime error from here on, such as CUInt rejecting the baud text or a hex value too
-        ' large for Integer, jumps to L2. L2 only closes the port, so no error line is added to
-        ' the list.
-        On Error GoTo L2
+        ' large for Integer, jumps to ClosePort. ClosePort only closes the port, so no error line is
+        ' added to the list.
+        On Error GoTo ClosePort
 
         baud = CUInt(BaudRate.Text)
         Status = Device.acSetBaud(baud)
@@ -209,7 +209,7 @@ Public Class can_configure
         ShowResult(CanStatus)
 ' The success path also reaches this line, so the port is closed once on every path that gets past
 ' the open.
-L2:
+ClosePort:
         Device.acCanClose()
     End Sub
 End Class

@@ -7,10 +7,10 @@ Namespace Can_Send
 	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
 		m_bRun = False    'stop send and receive immediately
 		Device.acCanClose()
-		On Error GoTo L0
+		On Error GoTo DisposeComponents
 		Thread1.Abort()
 		Thread1.Join()
-L0:
+DisposeComponents:
 		If disposing Then
 			If Not (components Is Nothing) Then
 				components.Dispose()

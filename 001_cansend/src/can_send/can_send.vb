@@ -184,8 +184,8 @@ Public Class can_send
             End If
 
             ' Any conversion failure from here on, such as a non-numeric baud rate or timeout,
-            ' jumps to L3, which closes the port and restores the Start button.
-            On Error GoTo L3
+            ' jumps to ClosePort, which closes the port and restores the Start button.
+            On Error GoTo ClosePort
             'set baudrate
             If Standard.Checked Then
                 Dim baud As Integer = CInt(BaudRate.Text)
@@ -200,13 +200,13 @@ Public Class can_send
                 Dim btr0Value, btr1Value As Byte
                 Dim temp As String = BTR0.Text
                 ' Convert.ToByte with base 16 raises an error for empty text, non-hex text or
-                ' values above FF, for example "1c" gives 28. The error is reported at L1, which
-                ' then falls through to L3 and closes the port.
-                On Error GoTo L1
+                ' values above FF, for example "1c" gives 28. The error is reported at InvalidBtr,
+                ' which then falls through to ClosePort and closes the port.
+                On Error GoTo InvalidBtr
                 btr0Value = Convert.ToByte(temp, 16)
                 temp = BTR1.Text
                 btr1Value = Convert.ToByte(temp, 16)
-                On Error GoTo L3
+                On Error GoTo ClosePort
                 code = Device.acSetBaudRegister(btr0Value, btr1Value)
                 If code < 0 Then
                     ShowStatus.Items.Add("Failed to set baud rate!")
@@ -219,7 +219,7 @@ Public Class can_send
             'set Send Time Out
             Dim Tout As UInt32
             ' This implicit conversion raises an error for non-numeric or negative text, which is
-            ' handled at L3.
+            ' handled at ClosePort.
             Tout = SendTimeOut.Text
             code = Device.acSetTimeOut(Tout, Tout)
             If code < 0 Then
@@ -252,9 +252,9 @@ Public Class can_send
             StartStop.Text = "Start"
         End If
         Return
-L1:
+InvalidBtr:
         ShowStatus.Items.Insert(0, "Invalid BTR value!")
-L3:
+ClosePort:
         Device.acCanClose()
         StartStop.Text = "Start"
     End Sub
