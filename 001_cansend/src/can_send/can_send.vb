@@ -64,7 +64,6 @@ Public Class can_send
         Dim strdata As String
         Dim code As Integer
         Dim Delegate1 As New myDelegate(AddressOf ListDelegate)
-		Dim Delegate2 As New myDelegate(AddressOf ButtonDelegate)
 
         Dim WData(0) As canmsg_t
         ' Bit 0 of flags marks a remote frame. It is added below for RTR, and the read side tests
@@ -158,8 +157,6 @@ Public Class can_send
         Dim code As Integer
         Dim handle As Integer = 1
         Dim id As Integer = 1
-        Dim count As Integer = 0
-        Dim time As Integer = 0
         Dim portname As String
 
         If StartStop.Text = "Start" Then
